@@ -8,7 +8,8 @@ using System.Windows.Forms;
 namespace Launcher
 {
 	/// <summary>
-	/// The window is minimized and hidden from the taskbar. It exists only so Load can fire.
+	/// The window is hidden from the taskbar and closes in Load, before it is shown. It exists only so
+	/// Load can fire.
 	/// </summary>
 	public class LauncherForm : Form
 	{
@@ -48,7 +49,6 @@ namespace Launcher
 			base.Name = "Form1";
 			ShowInTaskbar = false;
 			base.Text = "Form1";
-			WindowState = FormWindowState.Minimized;
 		}
 		private void LauncherForm_Load(object sender, EventArgs e)
 		{

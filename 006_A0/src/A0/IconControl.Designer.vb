@@ -26,7 +26,6 @@ Partial Public Class IconControl
         Me.Name = "IconControl"
         Me.ShowInTaskbar = False
         Me.Text = "Form1"
-        Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
 
     End Sub
 
