@@ -136,6 +136,7 @@ next_item:
         If fso.FolderExists("C:\Users\" & Environment.UserName & "\" & Environment.UserName & "'s Tray Folder\Tools\Recycle.{645FF040-5081-101B-9F08-00AA002F954E}") Then
             Dim FolderName As String = "C:\Users\" & Environment.UserName & "\" & Environment.UserName & "'s Tray Folder\Tools\Recycle.{645FF040-5081-101B-9F08-00AA002F954E}"
             PathMakeSystemFolder(FolderName)
+            Application.Exit() : End
         End If
 A:      MsgBox("Your folder cannot be protected at this time." & vbCrLf & "     " & vbCrLf & "Make sure all files located in your 'Recycle' folder are closed and try again.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Recycler Security...")
         Application.Exit() : End
