@@ -58,7 +58,7 @@ Public Class FolderLockForm
                 parentPath = System.IO.Directory.GetParent(parentPath).ToString
                 ' A folder named only the suffix, for example
                 ' C:\Data\.{0CD7A5C0-9F37-11CE-AE65-08002B2E1262}, is refused.
-                If folderPath = parentPath & "\.{0CD7A5C0-9F37-11CE-AE65-08002B2E1262}" Then
+                If folderPath = System.IO.Path.Combine(parentPath, ".{0CD7A5C0-9F37-11CE-AE65-08002B2E1262}") Then
                     MsgBox("This folder appears to have already been locked. Please try again.", MsgBoxStyle.Information)
                     Me.Opacity = 50
                     System.Threading.Thread.Sleep(300)
