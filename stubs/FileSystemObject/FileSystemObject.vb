@@ -63,9 +63,10 @@ Namespace Scripting
             Me.path = path
         End Sub
 
+        ' Only the attributes that can be set are taken: read-only, hidden, system and archive.
         Public WriteOnly Property Attributes() As Integer
             Set(ByVal value As Integer)
-                File.SetAttributes(path, CType(value, FileAttributes))
+                File.SetAttributes(path, CType(value And &H27, FileAttributes))
             End Set
         End Property
     End Class
