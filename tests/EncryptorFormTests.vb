@@ -1,0 +1,151 @@
+Imports System.IO
+Imports FileEncryptor
+
+Public Class EncryptorFormTests
+    Private Shared ReadOnly Encryption As String = UserFolder & "\Tools\File Encryption"
+
+    Private Shared Function Opened() As EncryptorForm
+        Install()
+        Dim form As New EncryptorForm()
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>Picks the file through Browse and its file dialog.</summary>
+    Private Shared Sub Choose(ByVal form As EncryptorForm, ByVal file As String)
+        Using New Dialogs(Path.GetFullPath(file))
+            Find(Of Button)(form, "btnBrowse").PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingASourceSetsTheDestinationAndTheButton()
+        NewWorkFolder()
+        File.WriteAllText("notes.txt", "plain")
+        File.WriteAllText("notes.txt.enc", "sealed")
+        Using form As EncryptorForm = Opened()
+            Choose(form, "notes.txt")
+            Assert.Equal(Encryption & "\Encrypted Files\notes.txt.enc", Find(Of TextBox)(form, "txtDestination").Text)
+            Assert.True(Find(Of Button)(form, "btnEncrypt").Enabled)
+            Assert.False(Find(Of Button)(form, "btnDecrypt").Enabled)
+            Choose(form, "notes.txt.enc")
+            Assert.Equal(Encryption & "\Decrypted Files\notes.txt", Find(Of TextBox)(form, "txtDestination").Text)
+            Assert.False(Find(Of Button)(form, "btnEncrypt").Enabled)
+            Assert.True(Find(Of Button)(form, "btnDecrypt").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EncryptKeepingTheOriginalThenDecryptGivesTheBytesBack()
+        NewWorkFolder()
+        Dim original() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray()
+        File.WriteAllBytes("photo.jpg", original)
+        Using form As EncryptorForm = Opened()
+            Choose(form, "photo.jpg")
+            Using answers As New Dialogs()
+                Find(Of Button)(form, "btnEncrypt").PerformClick()
+                Assert.Equal({"Please enter password."}, answers.Seen)
+            End Using
+            Assert.Empty(Directory.GetFiles(Encryption & "\Encrypted Files"))
+
+            Find(Of TextBox)(form, "txtPassword").Text = "s3cret"
+            Using answers As New Dialogs("OK", "No")
+                Find(Of Button)(form, "btnEncrypt").PerformClick()
+                Assert.Equal("The original file has NOT been destroyed.", answers.Seen.Last())
+            End Using
+            Assert.NotEqual(original, File.ReadAllBytes(Encryption & "\Encrypted Files\photo.jpg.enc"))
+
+            File.Copy(Encryption & "\Encrypted Files\photo.jpg.enc", "photo.jpg.enc")
+            Choose(form, "photo.jpg.enc")
+            Find(Of TextBox)(form, "txtPassword").Text = "s3cret"
+            Using New Dialogs()
+                Find(Of Button)(form, "btnDecrypt").PerformClick()
+            End Using
+            Assert.Equal(original, File.ReadAllBytes(Encryption & "\Decrypted Files\photo.jpg"))
+            Assert.Equal(original, File.ReadAllBytes("photo.jpg"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APasswordLongerThanEightCharactersCannotEncrypt()
+        NewWorkFolder()
+        File.WriteAllText("notes.txt", "plain")
+        Using form As EncryptorForm = Opened()
+            Choose(form, "notes.txt")
+            Find(Of TextBox)(form, "txtPassword").Text = "much too long"
+            Using answers As New Dialogs()
+                Find(Of Button)(form, "btnEncrypt").PerformClick()
+                Assert.Equal({"The source file could not be encrypted."}, answers.Seen)
+            End Using
+            Assert.True(File.Exists("notes.txt"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EncryptDestroyingTheOriginalShredsItAndShowsItInExplorer()
+        Dim work As String = NewWorkFolder()
+        ' A recording Explorer: it keeps the folder that it is asked to open and the shredded file.
+        File.WriteAllText("Explorer", "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > opened; cp 00000000 inspected" & vbLf)
+        Process.Start("chmod", "+x Explorer").WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", work & ":" & Environment.GetEnvironmentVariable("PATH"))
+        File.WriteAllText("letter.txt", "dear diary")
+        Using form As EncryptorForm = Opened()
+            Choose(form, "letter.txt")
+            Find(Of TextBox)(form, "txtPassword").Text = "pw"
+            Using answers As New Dialogs("OK", "Yes", "Yes")
+                Find(Of Button)(form, "btnEncrypt").PerformClick()
+                Assert.Equal("The original file has been destroyed.", answers.Seen.Last())
+            End Using
+        End Using
+        Assert.Equal(work, File.ReadAllText("opened"))
+        Assert.Equal(New String("3"c, "dear diary".Length + 1), File.ReadAllText("inspected"))
+        Assert.False(File.Exists("letter.txt"))
+        Assert.False(File.Exists("00000000"))
+        Assert.True(File.Exists(Encryption & "\Encrypted Files\letter.txt.enc"))
+    End Sub
+
+    <Fact>
+    Public Sub ClearEmptiesTheFieldsAndDisablesBothButtons()
+        NewWorkFolder()
+        File.WriteAllText("notes.txt", "plain")
+        Using form As EncryptorForm = Opened()
+            Choose(form, "notes.txt")
+            Find(Of TextBox)(form, "txtPassword").Text = "pw"
+            Find(Of Button)(form, "clearbtn").PerformClick()
+            For Each box As String In {"txtSource", "txtPassword", "txtDestination"}
+                Assert.Equal("", Find(Of TextBox)(form, box).Text)
+            Next
+            Assert.False(Find(Of Button)(form, "btnEncrypt").Enabled)
+            Assert.False(Find(Of Button)(form, "btnDecrypt").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CloseWarnsOfASecurityRiskOnlyWhenDecryptedFilesHoldsAFile()
+        NewWorkFolder()
+        Directory.CreateDirectory(Encryption & "\Decrypted Files")
+        Assert.DoesNotContain("SECURITY RISK", RunAlone("EncryptorFormTests.Close").Output)
+        File.WriteAllText(Path.Combine(Encryption & "\Decrypted Files", "plain.txt"), "secret")
+        Assert.Contains("SECURITY RISK", RunAlone("EncryptorFormTests.Close").Output)
+    End Sub
+
+    ''' <summary>Run alone, since Close exits the application: prints the messages that it shows.</summary>
+    Public Shared Sub Close()
+        Using form As EncryptorForm = Opened(), answers As New Dialogs()
+            Find(Of Button)(form, "CloseBtn").PerformClick()
+            Console.Write(String.Join(vbLf, answers.Seen))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartEndsAtOnceUnlessTheInstallerSetIns()
+        NewWorkFolder()
+        Install("ins", 0)
+        Dim program As Child = Run(Built("001_FileEncryptor/src", "FileEncryptor.exe"))
+        Assert.Equal(0, program.ExitCode)
+        Assert.DoesNotContain("Encrypt/Decrypt File", program.Titles)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(SettingsKey)
+        program = Run(Built("001_FileEncryptor/src", "FileEncryptor.exe"))
+        Assert.DoesNotContain("Encrypt/Decrypt File", program.Titles)
+    End Sub
+End Class
