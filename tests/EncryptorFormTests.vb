@@ -86,7 +86,7 @@ Public Class EncryptorFormTests
         Dim work As String = NewWorkFolder()
         ' A recording Explorer: it keeps the folder that it is asked to open and the shredded file.
         File.WriteAllText("Explorer", "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > opened; cp 00000000 inspected" & vbLf)
-        Process.Start("chmod", "+x Explorer").WaitForExit()
+        Process.Start(New ProcessStartInfo("chmod", "+x Explorer") With {.UseShellExecute = False}).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", work & ":" & Environment.GetEnvironmentVariable("PATH"))
         File.WriteAllText("letter.txt", "dear diary")
         Using form As EncryptorForm = Opened()

@@ -82,10 +82,11 @@ Public Class ProgramStartTests
     Public Sub StartModuleGivesTheErrorForAMissingPathOrATakenName()
         NewWorkFolder()
         Install()
-        File.WriteAllText("note.txt", "new")
-        File.WriteAllText(UserFolder & "\note.txt", "old")
+        Directory.CreateDirectory("outside/album")
+        File.WriteAllText("outside/album/beach.jpg", "sand")
+        Directory.CreateDirectory(UserFolder & "\album")
         Assert.Contains("Try Again", Run(Built("009_a/src", "a.exe"), "/no/such/file").Titles)
-        Assert.Contains("Try Again", Run(Built("009_a/src", "a.exe"), Path.GetFullPath("note.txt")).Titles)
-        Assert.Equal("old", File.ReadAllText(UserFolder & "\note.txt"))
+        Assert.Contains("Try Again", Run(Built("009_a/src", "a.exe"), Path.GetFullPath("outside/album")).Titles)
+        Assert.Empty(Directory.GetFileSystemEntries(UserFolder & "\album"))
     End Sub
 End Class
