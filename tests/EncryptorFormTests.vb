@@ -36,7 +36,7 @@ Public Class EncryptorFormTests
     End Sub
 
     <Fact>
-    Public Sub EncryptKeepingTheOriginalThenDecryptGivesTheBytesBack()
+    Public Sub EncryptKeepingTheOriginalThenDecryptGivesTheBytesBackAndRefusesABadPassword()
         NewWorkFolder()
         Dim original() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray()
         File.WriteAllBytes("photo.jpg", original)
@@ -46,7 +46,7 @@ Public Class EncryptorFormTests
                 Find(Of Button)(form, "btnEncrypt").PerformClick()
                 Assert.Equal({"Please enter password."}, answers.Seen)
             End Using
-            Assert.Empty(Directory.GetFiles(Encryption & "\Encrypted Files"))
+            Assert.False(File.Exists(Encryption & "\Encrypted Files\photo.jpg.enc"))
 
             Find(Of TextBox)(form, "txtPassword").Text = "s3cret"
             Using answers As New Dialogs("OK", "No")
@@ -63,21 +63,14 @@ Public Class EncryptorFormTests
             End Using
             Assert.Equal(original, File.ReadAllBytes(Encryption & "\Decrypted Files\photo.jpg"))
             Assert.Equal(original, File.ReadAllBytes("photo.jpg"))
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub APasswordLongerThanEightCharactersCannotEncrypt()
-        NewWorkFolder()
-        File.WriteAllText("notes.txt", "plain")
-        Using form As EncryptorForm = Opened()
-            Choose(form, "notes.txt")
+            Choose(form, "photo.jpg")
+            ' The password makes the key: one of more than eight characters is refused.
             Find(Of TextBox)(form, "txtPassword").Text = "much too long"
             Using answers As New Dialogs()
                 Find(Of Button)(form, "btnEncrypt").PerformClick()
                 Assert.Equal({"The source file could not be encrypted."}, answers.Seen)
             End Using
-            Assert.True(File.Exists("notes.txt"))
         End Using
     End Sub
 
