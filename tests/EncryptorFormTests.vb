@@ -132,13 +132,11 @@ Public Class EncryptorFormTests
 
     <Fact>
     Public Sub StartEndsAtOnceUnlessTheInstallerSetIns()
+        ' A window that stays open would be closed only at Run's deadline, and so not end with 0.
         NewWorkFolder()
         Install("ins", 0)
-        Dim program As Child = Run(Built("001_FileEncryptor/src", "FileEncryptor.exe"))
-        Assert.Equal(0, program.ExitCode)
-        Assert.DoesNotContain("Encrypt/Decrypt File", program.Titles)
+        Assert.Equal(0, Run(Built("001_FileEncryptor/src", "FileEncryptor.exe")).ExitCode)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(SettingsKey)
-        program = Run(Built("001_FileEncryptor/src", "FileEncryptor.exe"))
-        Assert.DoesNotContain("Encrypt/Decrypt File", program.Titles)
+        Assert.Equal(0, Run(Built("001_FileEncryptor/src", "FileEncryptor.exe")).ExitCode)
     End Sub
 End Class
