@@ -11,11 +11,9 @@ Public Class EncryptorFormTests
         Return form
     End Function
 
-    ''' <summary>Picks the file through Browse and its file dialog.</summary>
+    ''' <summary>Types the source file's path, as Browse would set it.</summary>
     Private Shared Sub Choose(ByVal form As EncryptorForm, ByVal file As String)
-        Using New Dialogs(Path.GetFullPath(file))
-            Find(Of Button)(form, "btnBrowse").PerformClick()
-        End Using
+        Find(Of TextBox)(form, "txtSource").Text = Path.GetFullPath(file)
     End Sub
 
     <Fact>

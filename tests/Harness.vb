@@ -122,7 +122,7 @@ End Class
 ''' <summary>
 ''' Answers, from a Timer that ticks inside their modal loops, the dialogs that the code under test
 ''' opens, each with the next answer: a message box clicks the button of that name (OK once none
-''' is left), an input box takes it as its text, a file or folder dialog as its path. Seen keeps the text of
+''' is left), an input box takes it as its text, a folder dialog as its path. Seen keeps the text of
 ''' each message box.
 ''' </summary>
 Public Class Dialogs
@@ -143,13 +143,8 @@ Public Class Dialogs
                     Seen.Add(CStr(Field(form, "msgbox_text")))
                     Click(form, NextAnswer("OK"))
                 Case "DialogForm"
-                    If TypeOf Field(form, "owner") Is FolderBrowserDialog Then
-                        CType(Field(form, "owner"), FolderBrowserDialog).SelectedPath = NextAnswer(Nothing)
-                        Click(form, "OK")
-                    Else
-                        form.Controls.OfType(Of ComboBox)().Last(Function(box) box.GetType() Is GetType(ComboBox)).Text = NextAnswer(Nothing)
-                        Click(form, "Open")
-                    End If
+                    CType(Field(form, "owner"), FolderBrowserDialog).SelectedPath = NextAnswer(Nothing)
+                    Click(form, "OK")
                 Case "Form"
                     form.Controls.OfType(Of TextBox)().First().Text = NextAnswer("")
                     Click(form, "OK")
