@@ -34,7 +34,7 @@ Public Class EncryptorFormTests
     End Sub
 
     <Fact>
-    Public Sub EncryptKeepingTheOriginalThenDecryptGivesTheBytesBackAndRefusesABadPassword()
+    Public Sub EncryptKeepingTheOriginalThenDecryptGivesTheBytesBackOnlyWithItsPassword()
         NewWorkFolder()
         Dim original() As Byte = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray()
         File.WriteAllBytes("photo.jpg", original)
@@ -46,29 +46,30 @@ Public Class EncryptorFormTests
             End Using
             Assert.False(File.Exists(Encryption & "\Encrypted Files\photo.jpg.enc"))
 
-            Find(Of TextBox)(form, "txtPassword").Text = "s3cret"
-            Using answers As New Dialogs("OK", "No")
-                Find(Of Button)(form, "btnEncrypt").PerformClick()
-                Assert.Equal("The original file has NOT been destroyed.", answers.Seen.Last())
-            End Using
-            Assert.NotEqual(original, File.ReadAllBytes(Encryption & "\Encrypted Files\photo.jpg.enc"))
+            ' A short password and one of more than eight characters.
+            For Each password As String In {"s3cret", "a much longer passphrase"}
+                Choose(form, "photo.jpg")
+                Find(Of TextBox)(form, "txtPassword").Text = password
+                Using answers As New Dialogs("OK", "No")
+                    Find(Of Button)(form, "btnEncrypt").PerformClick()
+                    Assert.Equal("The original file has NOT been destroyed.", answers.Seen.Last())
+                End Using
+                Assert.NotEqual(original, File.ReadAllBytes(Encryption & "\Encrypted Files\photo.jpg.enc"))
 
-            File.Copy(Encryption & "\Encrypted Files\photo.jpg.enc", "photo.jpg.enc")
-            Choose(form, "photo.jpg.enc")
-            Find(Of TextBox)(form, "txtPassword").Text = "s3cret"
-            Using New Dialogs()
-                Find(Of Button)(form, "btnDecrypt").PerformClick()
-            End Using
-            Assert.Equal(original, File.ReadAllBytes(Encryption & "\Decrypted Files\photo.jpg"))
+                File.Copy(Encryption & "\Encrypted Files\photo.jpg.enc", "photo.jpg.enc", True)
+                Choose(form, "photo.jpg.enc")
+                Find(Of TextBox)(form, "txtPassword").Text = "wrong"
+                Using answers As New Dialogs()
+                    Find(Of Button)(form, "btnDecrypt").PerformClick()
+                    Assert.Equal({"The source file could not be decrypted."}, answers.Seen)
+                End Using
+                Find(Of TextBox)(form, "txtPassword").Text = password
+                Using New Dialogs()
+                    Find(Of Button)(form, "btnDecrypt").PerformClick()
+                End Using
+                Assert.Equal(original, File.ReadAllBytes(Encryption & "\Decrypted Files\photo.jpg"))
+            Next
             Assert.Equal(original, File.ReadAllBytes("photo.jpg"))
-
-            Choose(form, "photo.jpg")
-            ' The password makes the key: one of more than eight characters is refused.
-            Find(Of TextBox)(form, "txtPassword").Text = "much too long"
-            Using answers As New Dialogs()
-                Find(Of Button)(form, "btnEncrypt").PerformClick()
-                Assert.Equal({"The source file could not be encrypted."}, answers.Seen)
-            End Using
         End Using
     End Sub
 
@@ -93,6 +94,18 @@ Public Class EncryptorFormTests
         Assert.False(File.Exists("letter.txt"))
         Assert.False(File.Exists("00000000"))
         Assert.True(File.Exists(Encryption & "\Encrypted Files\letter.txt.enc"))
+
+        ' A folder that takes the shredded file's name: the user is told that the shred failed.
+        Directory.CreateDirectory("00000000")
+        File.WriteAllText("letter.txt", "dear diary")
+        Using form As EncryptorForm = Opened()
+            Choose(form, "letter.txt")
+            Find(Of TextBox)(form, "txtPassword").Text = "pw"
+            Using answers As New Dialogs("OK", "Yes")
+                Find(Of Button)(form, "btnEncrypt").PerformClick()
+                Assert.Equal("Failed to shred file: " & Path.GetFullPath("letter.txt"), answers.Seen.Last())
+            End Using
+        End Using
     End Sub
 
     <Fact>

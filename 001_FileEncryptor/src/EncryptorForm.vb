@@ -94,11 +94,14 @@ Public Class EncryptorForm
 
     Private Sub EncryptFile(ByVal sPassword As String, ByVal sOldFilePath As String, ByVal sNewFilePath As String)
         Dim Decrypted As Integer
+        Dim F1 As System.IO.FileStream = Nothing, F2 As System.IO.FileStream = Nothing
         Try
             Dim Aes As New System.Security.Cryptography.RijndaelManaged
             Dim B() As Byte = New System.Text.UnicodeEncoding().GetBytes(sPassword.PadRight(8, "*"))
-            Dim F1 As New System.IO.FileStream(sOldFilePath, IO.FileMode.Open)
-            Dim F2 As New System.IO.FileStream(sNewFilePath, IO.FileMode.Create)
+            ' A password of more than eight characters is hashed down to the 16 bytes that key and IV take.
+            If B.Length > 16 Then B = System.Security.Cryptography.SHA256.Create().ComputeHash(B) : ReDim Preserve B(15)
+            F1 = New System.IO.FileStream(sOldFilePath, IO.FileMode.Open)
+            F2 = New System.IO.FileStream(sNewFilePath, IO.FileMode.Create)
             Dim cs As System.Security.Cryptography.CryptoStream
             cs = New System.Security.Cryptography.CryptoStream(F2, Aes.CreateEncryptor(B, B), System.Security.Cryptography.CryptoStreamMode.Write)
             Do
@@ -110,6 +113,8 @@ Public Class EncryptorForm
             cs.Close()
             F2.Close()
         Catch
+            If F1 IsNot Nothing Then F1.Close()
+            If F2 IsNot Nothing Then F2.Close()
             MsgBox("The source file could not be encrypted.", MsgBoxStyle.Critical)
             Exit Sub
         End Try
@@ -120,7 +125,7 @@ Public Class EncryptorForm
         MsgBox("Your source file was encrypted to...   " & ffname, MsgBoxStyle.Information)
         Dim result As DialogResult = MsgBox("     " & vbCrLf & "Do you want to destroy and permanently remove the original file?" & vbCrLf & "     " & vbCrLf & "It will be shredded, renamed, and permanently removed." & vbCrLf & "     " & vbCrLf & "     " & vbCrLf & "note: The selected file must be closed before you click 'OK' or an error will result." & vbCrLf & "     ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question)
         If result = Windows.Forms.DialogResult.Yes Then
-            ShredFile(SourceBox.Text, 2)
+            ShredFile(SourceBox.Text, 2, True)
         End If
         If result = Windows.Forms.DialogResult.No Then
             SourceBox.Text = ""
@@ -138,11 +143,14 @@ Public Class EncryptorForm
 
     Private Sub Decrypt(ByVal sPassword As String, ByVal sOldFilePath As String, ByVal sNewFilePath As String)
         Dim Decrypted As Integer
+        Dim F1 As System.IO.FileStream = Nothing, F2 As System.IO.FileStream = Nothing
 
         Try
             Dim B() As Byte = New System.Text.UnicodeEncoding().GetBytes(sPassword.PadRight(8, "*"))
-            Dim F1 As New System.IO.FileStream(sOldFilePath, IO.FileMode.Open)
-            Dim F2 As New System.IO.FileStream(sNewFilePath, IO.FileMode.Create)
+            ' A password of more than eight characters is hashed down to the 16 bytes that key and IV take.
+            If B.Length > 16 Then B = System.Security.Cryptography.SHA256.Create().ComputeHash(B) : ReDim Preserve B(15)
+            F1 = New System.IO.FileStream(sOldFilePath, IO.FileMode.Open)
+            F2 = New System.IO.FileStream(sNewFilePath, IO.FileMode.Create)
             Dim Aes As New System.Security.Cryptography.RijndaelManaged
             Dim C As System.Security.Cryptography.CryptoStream
             C = New System.Security.Cryptography.CryptoStream(F1, Aes.CreateDecryptor(B, B), System.Security.Cryptography.CryptoStreamMode.Read)
@@ -155,6 +163,10 @@ Public Class EncryptorForm
             C.Close()
             F1.Close()
         Catch
+            If F1 IsNot Nothing Then F1.Close()
+            If F2 IsNot Nothing Then F2.Close()
+            MsgBox("The source file could not be decrypted.", MsgBoxStyle.Critical)
+            Exit Sub
         End Try
 
         EncryptButton.Enabled = False
@@ -274,7 +286,7 @@ Public Class EncryptorForm
 #Region "Warn About Decrypted Files & Exit"
     Private Sub CloseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseBtn.Click
         Dim folderPath As String
-        Dim iKilobytes As Integer
+        Dim iKilobytes As Long
         Dim iMegabytes As Integer
         Dim strKilo As String
         If fso.FolderExists("C:\Users\" & Environment.UserName & "\" & Environment.UserName & "'s Tray Folder\Tools\File Encryption\Decrypted Files") Then
