@@ -143,10 +143,9 @@ Public Class Options
         Dim Ta6 As RegistryKey, sdto As Integer
         Ta6 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
         ' The stored value must lie in the trackbar's range of 1 to 10 (Minimum set in the
-        ' designer, Maximum left at its default of 10). CInt turns a missing value into 0, which
-        ' is below Minimum. Setting Value from code does not raise Scroll, so loading never writes
-        ' sdto back.
-        sdto = CInt(Ta6.GetValue("sdto"))
+        ' designer, Maximum left at its default of 10). A missing value reads as the default of
+        ' 1. Setting Value from code does not raise Scroll, so loading never writes sdto back.
+        sdto = CInt(Ta6.GetValue("sdto", 1))
         ' The designer sets Value to 1, so this line is what moves the slider to the stored
         ' number.
         OverwriteTrackBar.Value = sdto
