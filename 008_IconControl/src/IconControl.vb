@@ -24,8 +24,8 @@ Public Class IconControl
     Private Sub Enable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Enable.Click
         Dim regKey As RegistryKey
         Dim subKey As RegistryKey
-        ' The key must already exist, because OpenSubKey returns Nothing when it is missing.
-        regKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder", True)
+        ' CreateSubKey opens the key for writing, and creates it when it is missing.
+        regKey = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder")
         subKey = regKey.CreateSubKey("Settings")
         ' Enable stores the string "0" and Disable stores "1".
         subKey.SetValue("icnc", "0")
@@ -34,7 +34,7 @@ Public Class IconControl
     Private Sub Disable_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Disable.Click
         Dim regKey As RegistryKey
         Dim subKey As RegistryKey
-        regKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder", True)
+        regKey = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder")
         subKey = regKey.CreateSubKey("Settings")
         subKey.SetValue("icnc", "1")
     End Sub
