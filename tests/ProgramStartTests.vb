@@ -71,6 +71,8 @@ Public Class ProgramStartTests
         Directory.CreateDirectory("outside/album/2024")
         File.WriteAllText("outside/album/2024/beach.jpg", "sand")
         File.WriteAllText("outside/note.txt", "remember")
+        ' The first start makes the settings key that it opens.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Garlarix")
         Dim copy As Child = Run(Built("009_a/src", "a.exe"), """" & Path.GetFullPath("outside/note.txt") & """")
         Assert.Equal("remember", File.ReadAllText(UserFolder & "\note.txt"))
         Assert.Contains("a", copy.Titles)
@@ -88,5 +90,7 @@ Public Class ProgramStartTests
         Assert.Contains("Try Again", Run(Built("009_a/src", "a.exe"), "/no/such/file").Titles)
         Assert.Contains("Try Again", Run(Built("009_a/src", "a.exe"), Path.GetFullPath("outside/album")).Titles)
         Assert.Empty(Directory.GetFileSystemEntries(UserFolder & "\album"))
+        ' Started with no path, it ends quietly.
+        Assert.Equal(0, Run(Built("009_a/src", "a.exe")).ExitCode)
     End Sub
 End Class
