@@ -40,6 +40,26 @@ Public Class UninstallerTests
     End Sub
 
     <Fact>
+    Public Sub OkKeepsABriefcaseFileThatCannotTakeItsNameAndASharedFolderOfOverTwoGigabytes()
+        NewWorkFolder()
+        Install()
+        Directory.CreateDirectory(UserFolder)
+        File.WriteAllText(Profile & "\AppData\Latched", "briefcase")
+        File.WriteAllText(UserFolder & "\tfBriefcase Contents.zip", "earlier")
+        Dim vendor As String = "C:\Program Files\Common Files\Garlarix"
+        Directory.CreateDirectory(vendor)
+        Using data As New FileStream(Path.Combine(vendor, "data"), FileMode.Create)
+            data.SetLength(3L * 1024 * 1024 * 1024)
+        End Using
+
+        Assert.Equal(0, Run(Built("010_App/src", "App.exe")).ExitCode)
+
+        Assert.Equal("earlier", File.ReadAllText(UserFolder & "\tfBriefcase Contents.zip"))
+        Assert.Equal("briefcase", File.ReadAllText(UserFolder & "\Latched.zip"))
+        Assert.True(File.Exists(Path.Combine(vendor, "data")))
+    End Sub
+
+    <Fact>
     Public Sub ShredFolderLeavesNothingBehindAndGetDirectorySizeCountsSubfolders()
         NewWorkFolder()
         RunAlone("UninstallerTests.ShredAndMeasure")
@@ -56,7 +76,12 @@ Public Class UninstallerTests
         Assert.Equal(10L, uninstaller.GetDirectorySize(Path.GetFullPath("victim"), False))
         Assert.Equal(0L, uninstaller.GetDirectorySize(Path.GetFullPath("missing"), True))
 
-        app.CreateInstance("App.FolderShredder").ShredFolder(Path.GetFullPath("victim"), 1)
+        Dim shredder As Object = app.CreateInstance("App.FolderShredder")
+        shredder.ShredFolder(Path.GetFullPath("victim"), 1)
         Assert.Empty(Directory.GetFileSystemEntries("."))
+        Using answers As New Dialogs()
+            shredder.ShredFile("missing", 1, True)
+            Assert.Equal({"Failed to shred file: missing"}, answers.Seen)
+        End Using
     End Sub
 End Class

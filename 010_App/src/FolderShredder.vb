@@ -126,7 +126,9 @@ Public Class FolderShredder
 
             System.Threading.Thread.Sleep(100)
         Catch Ex As Exception
-
+            If blnDisplayError = True Then
+                MessageBox.Show("Failed to shred file: " & strFile, "Shredder", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
         End Try
     End Function
 

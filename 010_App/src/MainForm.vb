@@ -124,36 +124,39 @@ Public Class MainForm
         'Rename the latched file for moving to backup start location
         If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
             ' The briefcase file is renamed into the user's tray folder first, so the shred below
-            ' runs only on whatever is still left at the old path.
+            ' runs only on whatever is still left at the old path. A rename that fails, as onto a
+            ' name already taken, leaves the file whole for the move further down.
+            Err.Clear()
             Rename(("C:\Users\" + (Environment.UserName + "\AppData\Latched")), _
             (("C:\Users\") + (Environment.UserName + ("\" + (Environment.UserName + ("'s Tray Folder\tfBriefcase Contents.zip"))))))
 
             System.Threading.Thread.Sleep(100)
 
-            removal.ShredFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched")), 1, False)
+            If Err.Number = 0 Then removal.ShredFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched")), 1, False)
         End If
 
         'Make sure that the latched file was removed
         System.Threading.Thread.Sleep(100)
 
         ' If shredding left the file behind, a plain delete removes it.
-        If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
+        If Err.Number = 0 And fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
             fso.DeleteFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched")))
         End If
 
         If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip"))) = True Then
+            Err.Clear()
             Rename(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip")), _
             (("C:\Users\") + (Environment.UserName + ("\" + (Environment.UserName + ("'s Tray Folder\tfBriefcase Contents.zip"))))))
 
             System.Threading.Thread.Sleep(100)
 
-            removal.ShredFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip")), 1, False)
+            If Err.Number = 0 Then removal.ShredFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip")), 1, False)
         End If
 
         'Make sure that the latched file was removed
         System.Threading.Thread.Sleep(100)
 
-        If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip"))) = True Then
+        If Err.Number = 0 And fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip"))) = True Then
             fso.DeleteFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched.zip")))
         End If
 
@@ -278,7 +281,7 @@ Public Class MainForm
         'Delete the Secure Deletion from the C Drive
         If fso.FolderExists(("C:\Users\" + (Environment.UserName + "\Secure Deletions"))) = True Then
             Rename(("C:\Users\" + (Environment.UserName + "\Secure Deletions")), _
-            ("C:\Users\" + (Environment.UserName + ("\" + (Environment.UserName + ("'s Tray Folder\Tools\Shredder\Secure Deletions.{645FF040-5081-101B-9F08-00AA002F954E}"))))))
+            ("C:\Users\" + (Environment.UserName + "\Secure Deletions.{645FF040-5081-101B-9F08-00AA002F954E}")))
 
             System.Threading.Thread.Sleep(100)
 
@@ -323,11 +326,12 @@ Public Class MainForm
         If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
             ' The leftover encoded briefcase file is kept by moving it into the tray folder as a
             ' zip, rather than being lost. The message appears only when the file was still
-            ' present.
+            ' present and the move took it.
+            Err.Clear()
             fso.MoveFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched")), _
             (("C:\Users\") + (Environment.UserName + ("\" + (Environment.UserName + "'s Tray Folder\Latched.zip")))))
 
-            MsgBox("There was a Tray Folder Briefcase 'Latched' file located " & _
+            If Err.Number = 0 Then MsgBox("There was a Tray Folder Briefcase 'Latched' file located " & _
             "under your profile in the Application Data folder. The contents of this 'Latched' file, " & _
             "which is a result of having the tfBriefcase Latched/encoded, has been moved to your " & _
             "Tray Folder anf placed in a zipped/compressed file. Be sure to located this compressed " & _
@@ -336,8 +340,9 @@ Public Class MainForm
 
         System.Threading.Thread.Sleep(200)
 
-        ' This is reached only if the move above did not take the file away.
-        If fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
+        ' A move that failed leaves the file whole; only what a move without error left behind is
+        ' shredded.
+        If Err.Number = 0 And fso.FileExists(("C:\Users\" + (Environment.UserName + "\AppData\Latched"))) = True Then
             removal.ShredFile(("C:\Users\" + (Environment.UserName + "\AppData\Latched")), 1, False)
         End If
 
@@ -446,7 +451,7 @@ Public Class MainForm
         End If
 
         Dim sDir As String = "C:\Program Files\Common Files\Garlarix"
-        Dim s As Integer = GetDirectorySize(sDir, True)
+        Dim s As Long = GetDirectorySize(sDir, True)
 
         Dim iFolderSizeInMB As Integer
         Dim sFolderSizeString As String
