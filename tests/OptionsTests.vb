@@ -19,10 +19,8 @@ Public Class OptionsTests
             Assert.False(Find(Of CheckBox)(form, "CheckBox2").Checked)
             Assert.Equal(7, Find(Of TrackBar)(form, "OverwriteTrackBar").Value)
         End Using
-        ' No overwrite number stored yet: the slider shows the default of 1.
-        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(SettingsKey, True)
-            key.DeleteValue("sdto")
-        End Using
+        ' No settings stored yet: the slider shows the default of 1.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(SettingsKey)
         Using form As Options = Opened()
             Assert.Equal(1, Find(Of TrackBar)(form, "OverwriteTrackBar").Value)
         End Using

@@ -29,7 +29,8 @@ Public Class ProgramStartTests
     <Fact>
     Public Sub EachStartOfA0FlipsIcnc()
         NewWorkFolder()
-        Install()
+        ' The first start makes the settings key when it is missing.
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
         For Each expected As String In {"1", "0", "1"}
             Assert.Equal(0, Run(Built("006_A0/src", "App.exe")).ExitCode)
             Assert.Equal(expected, Setting("icnc"))

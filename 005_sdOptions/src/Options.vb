@@ -41,10 +41,10 @@ Public Class Options
         'SECURE DELETE - RECENT DOCUMENTS REGISTRY SETTING CHECK ********************************************************************
         '-----------------------------------------------------------------------------------------------------------------------------
         Dim Ta1 As RegistryKey, sdrd As Object
-        ' The Settings key must already exist under HKEY_CURRENT_USER, since OpenSubKey returns
-        ' Nothing for a missing key and the next line uses the result directly. The key is opened
-        ' writable because setting Checked below can raise the handlers that write to it.
-        Ta1 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        ' CreateSubKey makes the Settings key when it is missing, so that the reads below and the
+        ' handlers find it. The key is opened writable because setting Checked below can raise the
+        ' handlers that write to it.
+        Ta1 = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder\Settings")
         sdrd = Ta1.GetValue("sdrd")
         'SDRD
         If sdrd <> Nothing Then

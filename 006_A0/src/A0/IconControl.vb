@@ -18,7 +18,8 @@ Partial Public Class IconControl
 
     Private Sub IconControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Key As RegistryKey
-        Key = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        ' CreateSubKey opens the key for writing, and creates it when it is missing.
+        Key = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder\Settings")
         ' A missing icnc returns the default False, which compares equal to 0, so the first run
         ' writes 1.
         Dim Value As Object = Key.GetValue("icnc", False)
