@@ -18,11 +18,11 @@ Partial Class FolderLockForm
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Friend WithEvents LockButton As System.Windows.Forms.Button
-    Friend WithEvents FolderLock As System.Windows.Forms.Button
+    Friend WithEvents UnlockButton As System.Windows.Forms.Button
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(FolderLockForm))
         Me.LockButton = New System.Windows.Forms.Button()
-        Me.FolderLock = New System.Windows.Forms.Button()
+        Me.UnlockButton = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'btnLock
@@ -36,12 +36,12 @@ Partial Class FolderLockForm
         '
         'btnUnlock
         '
-        Me.FolderLock.BackColor = System.Drawing.SystemColors.Control
-        Me.FolderLock.Location = New System.Drawing.Point(32, 40)
-        Me.FolderLock.Name = "btnUnlock"
-        Me.FolderLock.Size = New System.Drawing.Size(112, 24)
-        Me.FolderLock.TabIndex = 0
-        Me.FolderLock.Text = "Unlock"
+        Me.UnlockButton.BackColor = System.Drawing.SystemColors.Control
+        Me.UnlockButton.Location = New System.Drawing.Point(32, 40)
+        Me.UnlockButton.Name = "btnUnlock"
+        Me.UnlockButton.Size = New System.Drawing.Size(112, 24)
+        Me.UnlockButton.TabIndex = 0
+        Me.UnlockButton.Text = "Unlock"
         '
         'MainForm
         '
@@ -49,7 +49,7 @@ Partial Class FolderLockForm
         Me.BackColor = System.Drawing.Color.FromArgb(CType(224, Byte), CType(224, Byte), CType(224, Byte))
         Me.ClientSize = New System.Drawing.Size(176, 70)
         Me.Controls.Add(Me.LockButton)
-        Me.Controls.Add(Me.FolderLock)
+        Me.Controls.Add(Me.UnlockButton)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False

@@ -37,7 +37,7 @@ Public Class FolderLockForm
         If Not regVal = 1 Then End
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LockButton.Click
+    Private Sub LockButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LockButton.Click
         Try
             Me.Opacity = 50
             System.Threading.Thread.Sleep(300)
@@ -97,7 +97,7 @@ Public Class FolderLockForm
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderLock.Click
+    Private Sub UnlockButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnlockButton.Click
         Try
             Me.Opacity = 50
             System.Threading.Thread.Sleep(300)
