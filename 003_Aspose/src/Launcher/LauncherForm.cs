@@ -17,33 +17,28 @@ namespace Launcher
 		[STAThread]
 		public static void Main()
 		{
-			Application.Run((Form)new LauncherForm());
+			Application.Run(new LauncherForm());
 		}
 
 		public LauncherForm()
 		{
-			var form = this;
 			base.Load += new EventHandler(LauncherForm_Load);
-			form.InitializeComponent();
+			InitializeComponent();
 		}
 
 		protected override void Dispose(bool disposing)
 		{
 			if (disposing && this.components != null)
 			{
-				((IDisposable)this.components).Dispose();
+				this.components.Dispose();
 			}
 			base.Dispose(disposing);
 		}
 		[DebuggerStepThrough]
 		private void InitializeComponent()
 		{
-			var form = this;
-			Size size = new Size(5, 13);
-			form.AutoScaleBaseSize = size;
-			var sameForm = this;
-			size = new Size(128, 70);
-			sameForm.ClientSize = size;
+			AutoScaleBaseSize = new Size(5, 13);
+			ClientSize = new Size(128, 70);
 			MaximizeBox = false;
 			MinimizeBox = false;
 			base.Name = "Form1";

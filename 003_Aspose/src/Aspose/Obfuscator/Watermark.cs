@@ -18,8 +18,7 @@ namespace Aspose.Obfuscator
 		{
 			get
 			{
-				var result = this.text;
-				return result;
+				return this.text;
 			}
 			set
 			{

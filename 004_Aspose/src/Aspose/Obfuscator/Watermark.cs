@@ -13,8 +13,7 @@ namespace Aspose.Obfuscator
 		{
 			get
 			{
-				string str = this.text;
-				return str;
+				return this.text;
 			}
 			set
 			{
