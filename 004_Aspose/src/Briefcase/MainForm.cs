@@ -46,12 +46,12 @@ namespace Briefcase
 				Application.Exit();
 				return;
 			}
-			if (Directory.Exists(string.Concat(new string[] { "C:\\Users\\", Environment.UserName, "\\", Environment.UserName, "'s Tray Folder\\Tools\\Briefcase.{85BBD920-42A0-1069-A2E4-08002B30309D}" })))
+			if (Directory.Exists("C:\\Users\\" + Environment.UserName + "\\" + Environment.UserName + "'s Tray Folder\\Tools\\Briefcase.{85BBD920-42A0-1069-A2E4-08002B30309D}"))
 			{
-				string str = string.Concat(new string[] { "C:\\Users\\", Environment.UserName, "\\", Environment.UserName, "'s Tray Folder\\Tools\\Briefcase.{85BBD920-42A0-1069-A2E4-08002B30309D}" });
+				string briefcasePath = "C:\\Users\\" + Environment.UserName + "\\" + Environment.UserName + "'s Tray Folder\\Tools\\Briefcase.{85BBD920-42A0-1069-A2E4-08002B30309D}";
 				// The path is quoted because it contains the user name and spaces. Passing false
 				// returns at once instead of waiting for explorer to close.
-				Interaction.Shell(string.Concat("explorer.exe \"", str, "\""), AppWinStyle.NormalFocus, false, -1);
+				Interaction.Shell("explorer.exe \"" + briefcasePath + "\"", AppWinStyle.NormalFocus, false, -1);
 			}
 			Application.Exit();
 		}
