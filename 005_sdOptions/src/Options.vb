@@ -40,17 +40,17 @@ Public Class Options
         'SET the checkstates of the checkboxes.
         'SECURE DELETE - RECENT DOCUMENTS REGISTRY SETTING CHECK ********************************************************************
         '-----------------------------------------------------------------------------------------------------------------------------
-        Dim Ta1 As RegistryKey, sdrd As Object
+        Dim sdrdKey As RegistryKey, sdrd As Object
         ' CreateSubKey makes the Settings key when it is missing, so that the reads below and the
         ' handlers find it. The key is opened writable because setting Checked below can raise the
         ' handlers that write to it.
-        Ta1 = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder\Settings")
-        sdrd = Ta1.GetValue("sdrd")
+        sdrdKey = Registry.CurrentUser.CreateSubKey("Software\Titlebar\Tray Folder\Settings")
+        sdrd = sdrdKey.GetValue("sdrd")
         'SDRD
         If sdrd <> Nothing Then
             ' Values are stored as the strings "1" or "0", and the comparisons below convert
             ' late-bound, so the string "1" equals 1. Any other stored value unchecks the box.
-            sdrd = Ta1.GetValue("sdrd", False)
+            sdrd = sdrdKey.GetValue("sdrd", False)
             'IF SDRD = True THEN sdrdCheck.Checked = True
             If sdrd = 1 Then
                 ' Setting Checked raises CheckedChanged only when the state actually changes.
@@ -66,12 +66,12 @@ Public Class Options
 
         'SECURE DELETE - RUN HISTORY REGISTRY SETTING CHECK ***********************************
         '-----------------------------------------------------------------------------------------------------------------------------
-        Dim Ta2 As RegistryKey, sdrh As Object
-        Ta2 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-        sdrh = Ta2.GetValue("sdrh")
+        Dim sdrhKey As RegistryKey, sdrh As Object
+        sdrhKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        sdrh = sdrhKey.GetValue("sdrh")
         'SDRH
         If sdrh <> Nothing Then
-            sdrh = Ta2.GetValue("sdrh", False)
+            sdrh = sdrhKey.GetValue("sdrh", False)
             'IF SDRH = True THEN sdrhCheck.Checked = True
             If sdrh = 1 Then
                 CheckBox2.Checked = True
@@ -84,12 +84,12 @@ Public Class Options
 
         'SECURE DELETE - RECYCLE BIN REGISTRY SETTING CHECK ***********************
         '-----------------------------------------------------------------------------------------------------------------------------
-        Dim Ta3 As RegistryKey, sdrb As Object
-        Ta3 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-        sdrb = Ta3.GetValue("sdrb")
+        Dim sdrbKey As RegistryKey, sdrb As Object
+        sdrbKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        sdrb = sdrbKey.GetValue("sdrb")
         'SDCB
         If sdrb <> Nothing Then
-            sdrb = Ta3.GetValue("sdrb", False)
+            sdrb = sdrbKey.GetValue("sdrb", False)
             'IF SDCB = True THEN sdcbCheck.Checked = True
             If sdrb = 1 Then
                 CheckBox3.Checked = True
@@ -102,12 +102,12 @@ Public Class Options
 
         'SECURE DELETE - TEMP FOLDER REGISTRY SETTING CHECK ***********
         '-----------------------------------------------------------------------------------------------------------------------------
-        Dim Ta4 As RegistryKey, sdtf As Object
-        Ta4 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-        sdtf = Ta4.GetValue("sdtf")
+        Dim sdtfKey As RegistryKey, sdtf As Object
+        sdtfKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        sdtf = sdtfKey.GetValue("sdtf")
         'SDTF
         If sdtf <> Nothing Then
-            sdtf = Ta4.GetValue("sdtf", False)
+            sdtf = sdtfKey.GetValue("sdtf", False)
             'IF SDTF = True THEN sdtfCheck.Checked = True
             If sdtf = 1 Then
                 CheckBox4.Checked = True
@@ -121,12 +121,12 @@ Public Class Options
         'SECURE DELETE - CHECK ENC/OVER REGISTRY SETTING CHECK ***********
         '-----------------------------------------------------------------------------------------------------------------------------
         'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/CHECK ENCRYPTION/OVERWRITE value into/from the registry.
-        Dim Ta5 As RegistryKey, sdch As Object
-        Ta5 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-        sdch = Ta5.GetValue("sdch")
+        Dim sdchKey As RegistryKey, sdch As Object
+        sdchKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        sdch = sdchKey.GetValue("sdch")
         'SDCH
         If sdch <> Nothing Then
-            sdch = Ta5.GetValue("sdch", False)
+            sdch = sdchKey.GetValue("sdch", False)
             'IF SDCH = True THEN chChech.Checked = True
             If sdch = 1 Then
                 CheckBox5.Checked = True
@@ -140,12 +140,12 @@ Public Class Options
         'SECURE DELETE - TRACKBAR REGISTRY SETTING CHECK ***************************************
         '-----------------------------------------------------------------------------------------------------------------------------
         'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/OVERWRITE value into/from the registry.
-        Dim Ta6 As RegistryKey, sdto As Integer
-        Ta6 = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        Dim sdtoKey As RegistryKey, sdto As Integer
+        sdtoKey = Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
         ' The stored value must lie in the trackbar's range of 1 to 10 (Minimum set in the
         ' designer, Maximum left at its default of 10). A missing value reads as the default of
         ' 1. Setting Value from code does not raise Scroll, so loading never writes sdto back.
-        sdto = CInt(Ta6.GetValue("sdto", 1))
+        sdto = CInt(sdtoKey.GetValue("sdto", 1))
         ' The designer sets Value to 1, so this line is what moves the slider to the stored
         ' number.
         OverwriteTrackBar.Value = sdto
@@ -175,23 +175,23 @@ Public Class Options
         ' A checked box stores "1"; an unchecked box removes the value entirely.
         If (CheckBox1.Checked = True) Then
             'OPEN the REGISTRY KEY
-            Dim DRKey As Microsoft.Win32.RegistryKey
-            DRKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
+            Dim sdrdKey As Microsoft.Win32.RegistryKey
+            sdrdKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
                 ("Software\Titlebar\Tray Folder\Settings", True)
             'PUT/READ the sdrd value into/from the registry.
-            DRKey.SetValue("sdrd", "1")
+            sdrdKey.SetValue("sdrd", "1")
         Else
             'OPEN the REGISTRY KEY
-            Dim DRKey As Microsoft.Win32.RegistryKey
-            DRKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
+            Dim sdrdKey As Microsoft.Win32.RegistryKey
+            sdrdKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey _
                 ("Software\Titlebar\Tray Folder\Settings", True)
             'PUT/READ the sdrd value into/from the registry.
-            DRKey.SetValue("sdrd", "0")
+            sdrdKey.SetValue("sdrd", "0")
             ' SetValue runs first so the value is sure to exist when DeleteValue runs, because
             ' DeleteValue throws if the value is absent. An unchecked option therefore ends with
             ' no sdrd value at all, and Options_Load leaves such a box at its designer default of
             ' unchecked.
-            DRKey.DeleteValue("sdrd")
+            sdrdKey.DeleteValue("sdrd")
         End If
     End Sub
 
@@ -201,17 +201,17 @@ Public Class Options
         ' A checked box stores "1"; an unchecked box removes the value entirely.
         If (CheckBox2.Checked = True) Then
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/RUN HISTORY value into/from the registry.
-            Dim Ta2 As Microsoft.Win32.RegistryKey
-            Ta2 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta2.SetValue("sdrh", "1")
+            Dim sdrhKey As Microsoft.Win32.RegistryKey
+            sdrhKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdrhKey.SetValue("sdrh", "1")
         Else
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/RUN HISTORY value into/from the registry.
-            Dim Ta2 As Microsoft.Win32.RegistryKey
-            Ta2 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta2.SetValue("sdrh", "0")
+            Dim sdrhKey As Microsoft.Win32.RegistryKey
+            sdrhKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdrhKey.SetValue("sdrh", "0")
             ' Same order as for sdrd: write so the value exists, then delete, leaving no sdrh
             ' value when unchecked.
-            Ta2.DeleteValue("sdrh")
+            sdrhKey.DeleteValue("sdrh")
         End If
     End Sub
 
@@ -221,17 +221,17 @@ Public Class Options
         ' A checked box stores "1"; an unchecked box removes the value entirely.
         If (CheckBox3.Checked = True) Then
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/RECYCLE BIN value into/from the registry.
-            Dim Ta3 As Microsoft.Win32.RegistryKey
-            Ta3 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta3.SetValue("sdrb", "1")
+            Dim sdrbKey As Microsoft.Win32.RegistryKey
+            sdrbKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdrbKey.SetValue("sdrb", "1")
         Else
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/RECYCLE BIN value into/from the registry.
-            Dim Ta3 As Microsoft.Win32.RegistryKey
-            Ta3 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta3.SetValue("sdrb", "0")
+            Dim sdrbKey As Microsoft.Win32.RegistryKey
+            sdrbKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdrbKey.SetValue("sdrb", "0")
             ' Same order as for sdrd: write so the value exists, then delete, leaving no sdrb
             ' value when unchecked.
-            Ta3.DeleteValue("sdrb")
+            sdrbKey.DeleteValue("sdrb")
         End If
     End Sub
 
@@ -241,17 +241,17 @@ Public Class Options
         ' A checked box stores "1"; an unchecked box removes the value entirely.
         If (CheckBox4.Checked = True) Then
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/TEMP FOLDER value into/from the registry.
-            Dim Ta4 As Microsoft.Win32.RegistryKey
-            Ta4 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta4.SetValue("sdtf", "1")
+            Dim sdtfKey As Microsoft.Win32.RegistryKey
+            sdtfKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdtfKey.SetValue("sdtf", "1")
         Else
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/TEMP FOLDER value into/from the registry.
-            Dim Ta4 As Microsoft.Win32.RegistryKey
-            Ta4 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta4.SetValue("sdtf", "0")
+            Dim sdtfKey As Microsoft.Win32.RegistryKey
+            sdtfKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdtfKey.SetValue("sdtf", "0")
             ' Same order as for sdrd: write so the value exists, then delete, leaving no sdtf
             ' value when unchecked.
-            Ta4.DeleteValue("sdtf")
+            sdtfKey.DeleteValue("sdtf")
         End If
     End Sub
 
@@ -261,17 +261,17 @@ Public Class Options
         ' A checked box stores "1"; an unchecked box removes the value entirely.
         If (CheckBox5.Checked = True) Then
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/CHECK ENCRYPTION/OVERWRITE value into/from the registry.
-            Dim Ta5 As Microsoft.Win32.RegistryKey
-            Ta5 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta5.SetValue("sdch", "1")
+            Dim sdchKey As Microsoft.Win32.RegistryKey
+            sdchKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdchKey.SetValue("sdch", "1")
         Else
             'OPEN the REGISTRY KEY and PUT/READ the SECURE DELETE/CHECK ENCRYPTION/OVERWRITE value into/from the registry.
-            Dim Ta5 As Microsoft.Win32.RegistryKey
-            Ta5 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
-            Ta5.SetValue("sdch", "0")
+            Dim sdchKey As Microsoft.Win32.RegistryKey
+            sdchKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+            sdchKey.SetValue("sdch", "0")
             ' Same order as for sdrd: write so the value exists, then delete, leaving no sdch
             ' value when unchecked.
-            Ta5.DeleteValue("sdch")
+            sdchKey.DeleteValue("sdch")
         End If
     End Sub
 
@@ -326,41 +326,41 @@ Public Class Options
         ' number straight to the registry with no separate save step.
         Dim sdto As Integer
         sdto = OverwriteTrackBar.Value
-        Dim Ta1 As Microsoft.Win32.RegistryKey
+        Dim sdtoKey As Microsoft.Win32.RegistryKey
         'OPEN the REGISTRY KEY
-        Ta1 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
+        sdtoKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\Titlebar\Tray Folder\Settings", True)
         ' Only the values 1 to 10 are written, each as a string, and the trackbar range keeps the
         ' value inside that set. Any other value would write nothing and leave the old sdto in
         ' place.
         If (sdto = 1) Then
-            Ta1.SetValue("sdto", "1")
+            sdtoKey.SetValue("sdto", "1")
         End If
         If (sdto = 2) Then
-            Ta1.SetValue("sdto", "2")
+            sdtoKey.SetValue("sdto", "2")
         End If
         If (sdto = 3) Then
-            Ta1.SetValue("sdto", "3")
+            sdtoKey.SetValue("sdto", "3")
         End If
         If (sdto = 4) Then
-            Ta1.SetValue("sdto", "4")
+            sdtoKey.SetValue("sdto", "4")
         End If
         If (sdto = 5) Then
-            Ta1.SetValue("sdto", "5")
+            sdtoKey.SetValue("sdto", "5")
         End If
         If (sdto = 6) Then
-            Ta1.SetValue("sdto", "6")
+            sdtoKey.SetValue("sdto", "6")
         End If
         If (sdto = 7) Then
-            Ta1.SetValue("sdto", "7")
+            sdtoKey.SetValue("sdto", "7")
         End If
         If (sdto = 8) Then
-            Ta1.SetValue("sdto", "8")
+            sdtoKey.SetValue("sdto", "8")
         End If
         If (sdto = 9) Then
-            Ta1.SetValue("sdto", "9")
+            sdtoKey.SetValue("sdto", "9")
         End If
         If (sdto = 10) Then
-            Ta1.SetValue("sdto", "10")
+            sdtoKey.SetValue("sdto", "10")
         End If
     End Sub
 
