@@ -93,7 +93,7 @@ Public Class EncryptorForm
     End Sub
 
     Private Sub EncryptFile(ByVal sPassword As String, ByVal sOldFilePath As String, ByVal sNewFilePath As String)
-        Dim Decrypted As Integer
+        Dim Plain As Integer
         Dim F1 As System.IO.FileStream = Nothing, F2 As System.IO.FileStream = Nothing
         Try
             Dim Aes As New System.Security.Cryptography.RijndaelManaged
@@ -105,9 +105,9 @@ Public Class EncryptorForm
             Dim cs As System.Security.Cryptography.CryptoStream
             cs = New System.Security.Cryptography.CryptoStream(F2, Aes.CreateEncryptor(B, B), System.Security.Cryptography.CryptoStreamMode.Write)
             Do
-                Decrypted = F1.ReadByte
-                If Decrypted = -1 Then Exit Do
-                cs.WriteByte(Decrypted)
+                Plain = F1.ReadByte
+                If Plain = -1 Then Exit Do
+                cs.WriteByte(Plain)
             Loop
             F1.Close()
             cs.Close()
